@@ -157,7 +157,7 @@ Public Class Form1
         ListBox1.HorizontalScrollbar = True
         ' Skips listing when the PDT folder setting is empty or one character.
         If FolderName.Length > 1 Then
-            For Each FileName In Directory.GetFiles(FolderName, "*.pdt")
+            For Each FileName In Directory.GetFiles(FolderName, "*.pdt").OrderBy(Function(n) n, StringComparer.OrdinalIgnoreCase)
                 If CheckBox1.Checked Then
                     '非表示対象PDT
                     i = 0
@@ -185,7 +185,7 @@ Public Class Form1
     End Sub
 
     Public Sub File_Pdt_set()
-        ' Rows are grouped by the first two characters in GetFiles order; a new header is added
+        ' Rows are grouped by the first two characters in name order; a new header is added
         ' only when the prefix differs from the previous file's.
         wk2 = Path.GetFileName(FileName).Substring(0, 2)
 
