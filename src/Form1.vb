@@ -92,6 +92,7 @@ Public Class Form1
 
             i = i + 1
         Loop
+        sr.Close()
         ' The empty entry ends the list for the search in ListBox_SET; the array has 101 slots, so
         ' NoList_Pdt.txt may hold at most 100 lines.
         t_pdt(i) = ""
@@ -162,7 +163,7 @@ Public Class Form1
                     '非表示対象PDT
                     i = 0
                     Dim f As Boolean = False
-                    Do
+                    Do Until i >= 100 Or t_pdt(i) = ""
                         ' Each entry had vbCrLf appended when read, so the last 2 characters are
                         ' dropped before comparing with the file name.
                         wk3 = t_pdt(i).Substring(0, Len(t_pdt(i)) - 2)
@@ -170,7 +171,7 @@ Public Class Form1
                             f = True
                         End If
                         i = i + 1
-                    Loop Until i >= 100 Or t_pdt(i) = ""
+                    Loop
 
                     If f = False Then
                         File_Pdt_set()

@@ -40,6 +40,20 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    <Fact>
+    Sub EmptyNoListHidesNothing()
+        Dim list = Path.Combine(Bin, "NoList_Pdt.txt")
+        Dim saved = File.ReadAllBytes(list)
+        File.WriteAllText(list, "")
+        Try
+            Using f = StartForm(dir)
+                Assert.Contains("ESCP.pdt", f.ListBox1.Items.Cast(Of String))
+            End Using
+        Finally
+            File.WriteAllBytes(list, saved)
+        End Try
+    End Sub
+
     'job 4, job 5 (見出し行)
     <Fact>
     Sub SetOnPickedHeaderRowAsksForPdtAndWritesNothing()
