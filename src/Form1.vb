@@ -70,6 +70,7 @@ Public Class Form1
             ' When the key is missing or has any other value, it is added as ON and saved so later
             ' starts find it.
             Dim config As System.Configuration.Configuration = System.Configuration.ConfigurationManager.OpenExeConfiguration(System.Configuration.ConfigurationUserLevel.None)
+            config.AppSettings.Settings.Remove("Def Pdt")
             config.AppSettings.Settings.Add("Def Pdt", "ON")
             config.Save()
             CheckBox1.Checked = True
@@ -442,9 +443,8 @@ Public Class Form1
         設定読込１()
 
         If Red_No8 = "MJ1" Or Red_No8 = "MJ2" Then
-            ' The margin reads need at least 63 characters; a shorter value throws, and the
-            ' caller's Catch then shows no dialog.
-            If Len(in_set) > 39 Then
+            ' The margin reads need at least 63 characters; a shorter value shows no margins.
+            If Len(in_set) > 62 Then
                 Red_No5 = in_set.Substring(36, 3)
                 ' With a font field at 32, the margin fields start 4 characters later than in the
                 ' branch without it (46/49 and 58/61 instead of 42/45 and 54/57).
@@ -458,7 +458,7 @@ Public Class Form1
         Else
             ' The font text was already set by 設定読込１ above, so this assignment does not change it.
             Red_No8 = "MJ1"
-            If Len(in_set) > 31 Then
+            If Len(in_set) > 58 Then
                 Red_No5 = in_set.Substring(32, 3)
                 Red_No6 = in_set.Substring(42, 2) & in_set.Substring(45, 2)
                 Red_No7 = in_set.Substring(54, 2) & in_set.Substring(57, 2)
