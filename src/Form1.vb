@@ -14,8 +14,8 @@ Public Class Form1
     Private in_ritu, in_set,
             Red_No1, Red_No2, Red_No3, Red_No4, Red_No5,
             Red_No6, Red_No7, Red_No8, Red_No9 As String
-    Private XXX_No1, XXX_No2, XXX_No3, XXX_No4,
-            XXX_No6, XXX_No7, XXX_No8, XXX_No9 As String
+    Private Disp_No1, Disp_No2, Disp_No3, Disp_No4,
+            Disp_No6, Disp_No7, Disp_No8, Disp_No9 As String
 
 #End Region
 
@@ -399,17 +399,17 @@ Public Class Form1
                 MsgBox("■■■　設　定　内　容　■■■　" & vbCrLf _
                        & "" & vbCrLf _
                        & "【縮小率】" & vbCrLf _
-                       & "    " & XXX_No2 & vbCrLf _
+                       & "    " & Disp_No2 & vbCrLf _
                        & "【用紙ｻｲｽﾞ】" & vbCrLf _
-                       & "    " & XXX_No3 & vbCrLf _
+                       & "    " & Disp_No3 & vbCrLf _
                        & "【用紙方向】" & vbCrLf _
-                       & "    " & XXX_No4 & vbCrLf _
+                       & "    " & Disp_No4 & vbCrLf _
                        & "【余　白】" & vbCrLf _
-                       & "    左：" & XXX_No6 & "    上：" & XXX_No7 & vbCrLf _
+                       & "    左：" & Disp_No6 & "    上：" & Disp_No7 & vbCrLf _
                        & "【フォント】" & vbCrLf _
-                       & "    " & XXX_No8 & vbCrLf _
+                       & "    " & Disp_No8 & vbCrLf _
                        & "【両面印刷】" & vbCrLf _
-                       & "    " & XXX_No9)
+                       & "    " & Disp_No9)
             End If
 
         Catch ex As Exception
@@ -452,8 +452,8 @@ Public Class Form1
                 Red_No7 = in_set.Substring(58, 2) & in_set.Substring(61, 2)
                 設定読込２()
             Else
-                XXX_No6 = "なし"
-                XXX_No7 = "なし"
+                Disp_No6 = "なし"
+                Disp_No7 = "なし"
             End If
         Else
             ' The font text was already set by 設定読込１ above, so this assignment does not change it.
@@ -464,8 +464,8 @@ Public Class Form1
                 Red_No7 = in_set.Substring(54, 2) & in_set.Substring(57, 2)
                 設定読込２()
             Else
-                XXX_No6 = "なし"
-                XXX_No7 = "なし"
+                Disp_No6 = "なし"
+                Disp_No7 = "なし"
             End If
         End If
     End Sub
@@ -474,78 +474,78 @@ Public Class Form1
     Public Sub 設定読込１()
         Select Case Red_No2
             Case "F00"
-                XXX_No2 = "100%"
+                Disp_No2 = "100%"
             Case "F75"
-                XXX_No2 = "75%"
+                Disp_No2 = "75%"
             Case "F67"
-                XXX_No2 = "66.7%"
+                Disp_No2 = "66.7%"
             Case "FA4"
-                XXX_No2 = "連続→A4"
+                Disp_No2 = "連続→A4"
             Case "FB4"
-                XXX_No2 = "連続→B4"
+                Disp_No2 = "連続→B4"
             Case "F80"
-                XXX_No2 = "B4→A4(80%)"
+                Disp_No2 = "B4→A4(80%)"
             Case "F6B"
-                XXX_No2 = "A3→A4(66.7%)"
+                Disp_No2 = "A3→A4(66.7%)"
             Case "F12"
-                XXX_No2 = "A4→B4(120%)"
+                Disp_No2 = "A4→B4(120%)"
             Case "F14"
-                XXX_No2 = "A4→A3(141%)"
+                Disp_No2 = "A4→A3(141%)"
             Case Else
                 詳細倍率読込()
         End Select
 
         Select Case Red_No3
             Case "SA3"
-                XXX_No3 = "A3"
+                Disp_No3 = "A3"
             Case "SB4"
-                XXX_No3 = "B4"
+                Disp_No3 = "B4"
             Case "SA4"
-                XXX_No3 = "A4"
+                Disp_No3 = "A4"
             Case "SB5"
-                XXX_No3 = "B5"
+                Disp_No3 = "B5"
             Case "SA5"
-                XXX_No3 = "A5"
+                Disp_No3 = "A5"
             Case "SLE"
-                XXX_No3 = "レター"
+                Disp_No3 = "レター"
             Case "SRG"
-                XXX_No3 = "リーガル"
+                Disp_No3 = "リーガル"
             Case "SHA"
-                XXX_No3 = "ハガキ"
+                Disp_No3 = "ハガキ"
             Case "CS2"
-                XXX_No3 = "前面給紙ｶｾｯﾄ"
+                Disp_No3 = "前面給紙ｶｾｯﾄ"
             Case "CS1"
-                XXX_No3 = "第1給紙ｶｾｯﾄ"
+                Disp_No3 = "第1給紙ｶｾｯﾄ"
             Case "CS3"
-                XXX_No3 = "第2給紙ｶｾｯﾄ"
+                Disp_No3 = "第2給紙ｶｾｯﾄ"
             Case "CS4"
-                XXX_No3 = "第3給紙ｶｾｯﾄ"
+                Disp_No3 = "第3給紙ｶｾｯﾄ"
             Case "CS5"
-                XXX_No3 = "第4給紙ｶｾｯﾄ"
+                Disp_No3 = "第4給紙ｶｾｯﾄ"
             Case "CS6"
-                XXX_No3 = "第5給紙ｶｾｯﾄ"
+                Disp_No3 = "第5給紙ｶｾｯﾄ"
         End Select
 
         ' Any code other than MC4 is shown as portrait.
         If Red_No4 = "MC4" Then
-            XXX_No4 = "横"
+            Disp_No4 = "横"
         Else
-            XXX_No4 = "縦"
+            Disp_No4 = "縦"
         End If
 
         ' Any code other than MJ2, including empty, is shown as Mincho.
         If Red_No8 = "MJ2" Then
-            XXX_No8 = "ゴシック"
+            Disp_No8 = "ゴシック"
         Else
-            XXX_No8 = "明朝"
+            Disp_No8 = "明朝"
         End If
 
         If Red_No9 = "DPX" Then
-            XXX_No9 = "両面長辺綴じ"
+            Disp_No9 = "両面長辺綴じ"
         ElseIf Red_No9 = "TUM" Then
-            XXX_No9 = "両面短辺綴じ"
+            Disp_No9 = "両面短辺綴じ"
         Else
-            XXX_No9 = "片面印刷"
+            Disp_No9 = "片面印刷"
         End If
     End Sub
 
@@ -558,13 +558,13 @@ Public Class Form1
         ' The field is read as 1/1440 inch and converted to centimetres at one decimal, e.g. hex
         ' "05A0" = 1440 → 2.54 → 2.5㎝.
         a = Math.Round(a / 1440 * 2.54, 1)
-        XXX_No6 = a
-        XXX_No6 += "㎝"
+        Disp_No6 = a
+        Disp_No6 += "㎝"
 
         a = CLng("&H" & Red_No7)
         a = Math.Round(a / 1440 * 2.54, 1)
-        XXX_No7 = a
-        XXX_No7 += "㎝"
+        Disp_No7 = a
+        Disp_No7 += "㎝"
 
     End Sub
 
@@ -574,8 +574,8 @@ Public Class Form1
         SB.Capacity = 256
         GetPrivateProfileString("option", "/*RITU", "", SB, SB.Capacity, Pdffile)
         in_ritu = SB.ToString
-        XXX_No2 = CLng("&H" & in_ritu.Substring(28, 2))
-        XXX_No2 += "%"
+        Disp_No2 = CLng("&H" & in_ritu.Substring(28, 2))
+        Disp_No2 += "%"
     End Sub
 
 #End Region
