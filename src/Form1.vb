@@ -212,8 +212,7 @@ Public Class Form1
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
         With Me.ListBox1
             If .SelectedIndex <> -1 Then
-                Dim ABC As String = .SelectedItem.ToString
-                Label1.Text = ABC
+                Label1.Text = .SelectedItem.ToString
             End If
         End With
     End Sub
@@ -230,10 +229,9 @@ Public Class Form1
         PDT_START_SUB()
 
         ListBox1.ClearSelected()
-        Dim selidx As Integer = -1
-        ' A start index of -1 searches from the first item; selecting the match raises
+        ' Selecting the match raises
         ' SelectedIndexChanged, which puts the current setting into Label1.
-        selidx = ListBox1.FindStringExact(SetName, selidx)
+        Dim selidx As Integer = ListBox1.FindStringExact(SetName)
         If selidx <> -1 Then
             ListBox1.SetSelected(selidx, True)
         End If
@@ -438,7 +436,7 @@ Public Class Form1
             Red_No8 = ""
         End If
         ' Duplex is always taken from the last 3 characters, whatever the length of the value.
-        Red_No9 = in_set.Substring((Len(in_set) - 3), 3)
+        Red_No9 = in_set.Substring(Len(in_set) - 3, 3)
 
         設定読込１()
 
