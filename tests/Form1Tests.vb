@@ -3,7 +3,7 @@ Public Class Form1Tests
     ReadOnly dir As String = MakeSample()
     ReadOnly session As String = Path.Combine(dir, "session.ws")
 
-    'job 1
+    'Form1_Load
     <Theory>
     <InlineData("ON", "")>
     <InlineData("OFF", "ESCP.pdt")>
@@ -18,7 +18,7 @@ Public Class Form1Tests
         End Using
     End Sub
 
-    'job 3
+    'CheckBox1_Click, Def_Pdt_set, List_Pdt_set
     <Fact>
     Sub CheckBoxClickSavesDefPdtAndRelists()
         Using f = StartForm(dir)
@@ -54,7 +54,7 @@ Public Class Form1Tests
         End Try
     End Sub
 
-    'job 4, job 5 (見出し行)
+    'ListBox1_SelectedIndexChanged, SET_Syori (見出し行)
     <Fact>
     Sub SetOnPickedHeaderRowAsksForPdtAndWritesNothing()
         Using f = StartForm(dir)
@@ -65,7 +65,7 @@ Public Class Form1Tests
         Assert.Contains("PDTFILE=A4_TATE.pdt", File.ReadAllText(session))
     End Sub
 
-    'job 6: START_JOB の解読 (縮小率|用紙|方向|余白|フォント|両面)
+    '設定内容_SUB: START_JOB の解読 (縮小率|用紙|方向|余白|フォント|両面)
     <Theory>
     <InlineData("VER120", "F100MA4MC0000       F00 SA4 MC4 MJ2 000 00000005 A0       02 D0    DPX", "100%|A4|横|左：2.5㎝    上：1.3㎝|ゴシック|両面長辺綴じ")>
     <InlineData("VER120", "F100MB4MC0000       F75 SB4 MC0 000       08 70       00 00   TUM", "75%|B4|縦|左：3.8㎝    上：0㎝|明朝|両面短辺綴じ")>
@@ -82,7 +82,7 @@ Public Class Form1Tests
         End Using
     End Sub
 
-    'job 7 (キャンセル)
+    '環境設定_sub (キャンセル)
     <Fact>
     Sub SettingsCancelWritesNothingAndComesBackOnTop()
         Using f = StartForm(dir)
@@ -93,7 +93,7 @@ Public Class Form1Tests
         End Using
     End Sub
 
-    'job 8
+    'バージョン
     <Fact>
     Sub VersionShowsAssemblyVersionAndComesBackOnTop()
         Using f = StartForm(dir)
@@ -107,7 +107,7 @@ Public Class Form1Tests
         End Using
     End Sub
 
-    'job 9
+    'ヘルプ_sub
     <Fact>
     Sub HelpStartsViewerAndComesBackOnTopWhenItEnds()
         Dim chm = Path.Combine(Bin, "ヘルプ.chm")

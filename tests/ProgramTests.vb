@@ -1,17 +1,17 @@
-'End で終わる job: 実行ファイルを子プロセスで起動し、xdotool で操作する
+'End で終わる処理: 実行ファイルを子プロセスで起動し、xdotool で操作する
 Public Class ProgramTests
 
     ReadOnly dir As String = MakeSample()
     ReadOnly session As String = Path.Combine(dir, "session.ws")
 
-    'job 2
+    'Chek_File_Sub
     <Fact>
     Sub StartWithMissingSessionFileShowsErrorThenSettingsThenEnds()
         File.Delete(session)
         RunExe(dir, Win("ERROR"), Click("OK"), Win("環境設定"), Click("キャンセル"))
     End Sub
 
-    'job 5
+    'SET_Syori, sub_PrintSet
     <Fact>
     Sub SetWritesPickedPdtStartsSessionAndEnds()
         Dim out = RunExe(dir, Win("Print_Set") & " windowfocus --sync key Tab Tab Down", Click("設　定"))
@@ -19,7 +19,7 @@ Public Class ProgramTests
         Assert.Contains("PDTFILE=A4_YOKO.pdt", File.ReadAllText(session))
     End Sub
 
-    'job 7 (OK)
+    '環境設定_sub (OK)
     <Fact>
     Sub SettingsOkSavesBothPathsKeepsOtherKeysAndEnds()
         Dim config = Path.Combine(Bin, "E840set.exe.config")
@@ -30,7 +30,7 @@ Public Class ProgramTests
                      {"My Config", "PDT Folder", "File Address", "Def Pdt", "Wait time"}.Select(Function(k) ConfigValue(config, k)))
     End Sub
 
-    'job 10
+    'Button6 終了
     <Fact>
     Sub ExitButtonEndsTheProgram()
         RunExe(dir, Click("終　了"))

@@ -74,7 +74,7 @@ Module TestEnv
         Return shown
     End Function
 
-    '実行ファイルを子プロセスで起動して xdotool の手順で操作し、終わるのを待って標準出力を返す (End で終わる job 用)
+    '実行ファイルを子プロセスで起動して xdotool の手順で操作し、終わるのを待って標準出力を返す (End で終わる処理用)
     Function RunExe(dir As String, ParamArray steps() As String) As String
         WriteConfig(Path.Combine(Bin, "E840set.exe.config"), dir, "ON")
         Application.DoEvents() 'テストのプロセスで閉じた窓を X から消す
