@@ -229,8 +229,8 @@ Public Class Form1
         PDT_START_SUB()
 
         ListBox1.ClearSelected()
-        ' Selecting the match raises
-        ' SelectedIndexChanged, which puts the current setting into Label1.
+        ' Selecting the match raises SelectedIndexChanged, which puts the current setting into
+        ' Label1.
         Dim selidx As Integer = ListBox1.FindStringExact(SetName)
         If selidx <> -1 Then
             ListBox1.SetSelected(selidx, True)
